@@ -14,7 +14,7 @@ Public Class Export
 
         'For Online Server
         '------------------------
-        str = "server=203.0.113.10;database=ExportDb;uid=YOUR_DB_USER;pwd=YOUR_DB_PASSWORD"
+        str = System.Configuration.ConfigurationManager.ConnectionStrings("Con").ConnectionString
 
         cn = New SqlClient.SqlConnection(str)
         cn.Open()
@@ -71,7 +71,7 @@ Public Class Export
 
         'For Online Server
         '------------------------
-        str = "server=203.0.113.10;database=ExportDb;uid=YOUR_DB_USER;pwd=YOUR_DB_PASSWORD"
+        str = System.Configuration.ConfigurationManager.ConnectionStrings("Con").ConnectionString
 
         cn = New SqlClient.SqlConnection(str)
         cn.Open()
@@ -115,7 +115,7 @@ Public Class Export
 
         'For Online Server
         '------------------------
-        str = "server=203.0.113.10;database=ExportDb;uid=YOUR_DB_USER;pwd=YOUR_DB_PASSWORD"
+        str = System.Configuration.ConfigurationManager.ConnectionStrings("Con").ConnectionString
 
         cn = New SqlClient.SqlConnection(str)
         cn.Open()
@@ -146,7 +146,7 @@ Public Class Export
 
             'For Online Server
             '-------------------------
-            str = "server=203.0.113.10;database=ExportDb;uid=YOUR_DB_USER;pwd=YOUR_DB_PASSWORD"
+            str = System.Configuration.ConfigurationManager.ConnectionStrings("Con").ConnectionString
 
             cn = New SqlClient.SqlConnection(str)
             cn.Open()
@@ -203,7 +203,7 @@ Public Class Export
 
         'For Online Server
         '-------------------------
-        str = "server=203.0.113.10;database=ExportDb;uid=YOUR_DB_USER;pwd=YOUR_DB_PASSWORD"
+        str = System.Configuration.ConfigurationManager.ConnectionStrings("Con").ConnectionString
 
         cn = New SqlClient.SqlConnection(str)
         cn.Open()
@@ -285,7 +285,7 @@ Public Class Export
 
         'For Online Server
         '-------------------------
-        str = "server=203.0.113.10;database=ExportDb;uid=YOUR_DB_USER;pwd=YOUR_DB_PASSWORD"
+        str = System.Configuration.ConfigurationManager.ConnectionStrings("Con").ConnectionString
 
         cn = New SqlClient.SqlConnection(str)
         cn.Open()
