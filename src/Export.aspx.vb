@@ -148,6 +148,9 @@ Public Class Export
             '-------------------------
             str = System.Configuration.ConfigurationManager.ConnectionStrings("Con").ConnectionString
 
+            ' The date is read before the delete below, so that an empty or unreadable one writes nothing.
+            Dim jobCreateDate As String = CDate(txtJobCreateDate.Text).ToString("yyyy-MM-dd")
+
             cn = New SqlClient.SqlConnection(str)
             cn.Open()
             cmd = New SqlClient.SqlCommand
@@ -160,7 +163,7 @@ Public Class Export
 
             cmd = New SqlClient.SqlCommand
             cmd.CommandText = "Insert into Export Values(@JobCreateDate,@JobNo,@BillNo,@InvoiceNo,@PartyName,@GrossWt,@PortOfLading,@PortOfDischarge,@VesselVoyage,@ProviderName,@OBLDeliveredOnTo,@ThroughDocReceive,@NoOfPkgs,@NoOfContainers,@ESealCFSSeal,@Phyto,@Fumigation,@NameOfFumgnAgent,@COO_OR_GSP,@NameOfGoods,@CartingSend,@CartingReceivedOn,@BLDraftMadeOn,@VesselSailedOn,@SBNo,@DocumentSendToDockOn,@Remarks)"
-            cmd.Parameters.AddWithValue("@JobCreateDate", CDate(txtJobCreateDate.Text).ToString("yyyy-MM-dd"))
+            cmd.Parameters.AddWithValue("@JobCreateDate", jobCreateDate)
             cmd.Parameters.AddWithValue("@JobNo", txtJobNo.Text)
             cmd.Parameters.AddWithValue("@BillNo", txtBillNo.Text)
             cmd.Parameters.AddWithValue("@InvoiceNo", txtInvoiceNo.Text)
