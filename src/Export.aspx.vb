@@ -196,7 +196,7 @@ Public Class Export
             ScriptManager.RegisterStartupScript(Page, Page.GetType, "err_msg", "alert('Export Entry Modified Successfully.');", True)
 
         Else
-            ClientScript.RegisterStartupScript(Me.GetType(), "alert", "alert('You clicked NO!')", True)
+            ClientScript.RegisterStartupScript(Me.GetType(), "alert", "alert('You clicked NO!');", True)
         End If
     End Sub
 
