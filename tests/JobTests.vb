@@ -11,6 +11,12 @@ Public Class JobTests
                       "cmdAddContainer", "Add Container")
     End Sub
 
+    ' Under a ScriptManager the startup scripts run together in one block, so each alert must end
+    ' its statement for the browser to show it.
+    Shared Sub AssertAlert(page As Browser, text As String)
+        Assert.Matches("alert\('" & Regex.Escape(text) & "'\)[;\r\n]", page.Html)
+    End Sub
+
     Shared Function Displayed(jobNo As String) As Browser
         Dim export As New Browser("Export.aspx")
         export.Submit("txtJobNo", jobNo, "cmdDisplay", "Display")
@@ -36,7 +42,7 @@ Public Class JobTests
     <Fact>
     Sub Save_ThenDisplay_GivesBackTheJob()
         Dim export = SavedJob("SAVE-1")
-        Assert.Contains("alert('Export Entry Saved Successfully.')", export.Html)
+        AssertAlert(export, "Export Entry Saved Successfully.")
         Assert.Matches("name=""cmdSave""[^>]*disabled=""disabled""", export.Html)
         Dim shown = Displayed("SAVE-1")
         Assert.Equal("2026-12-01", shown.Field("txtJobCreateDate"))
@@ -57,7 +63,7 @@ Public Class JobTests
     Sub AddContainer_ListsEachContainerOfTheJob()
         Dim export = SavedJob("ADD-1")
         AddContainer(export, "BK-1")
-        Assert.Contains("alert('Container Added Successfully.')", export.Html)
+        AssertAlert(export, "Container Added Successfully.")
         Assert.Equal(1, export.GridRows())
         AddContainer(export, "BK-2")
         Assert.Equal(2, export.GridRows())
@@ -82,7 +88,7 @@ Public Class JobTests
         Dim export = SavedJob("UPD-1")
         AddContainer(export, "BK-1")
         export.Submit("txtPartyName", "Beta Ltd", "cmdUpdate", "Update", "confirm_value", "Yes")
-        Assert.Contains("alert('Export Entry Modified Successfully.')", export.Html)
+        AssertAlert(export, "Export Entry Modified Successfully.")
         Dim shown = Displayed("UPD-1")
         Assert.Equal("Beta Ltd", shown.Field("txtPartyName"))
         Assert.Equal(1, shown.GridRows())
@@ -92,7 +98,7 @@ Public Class JobTests
     Sub Update_Refused_WritesNothing()
         Dim export = SavedJob("UPD-2")
         export.Submit("txtPartyName", "Beta Ltd", "cmdUpdate", "Update", "confirm_value", "No")
-        Assert.Contains("alert('You clicked NO!')", export.Html)
+        AssertAlert(export, "You clicked NO!")
         Assert.Equal("Acme & Co", Displayed("UPD-2").Field("txtPartyName"))
     End Sub
 
