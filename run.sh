@@ -5,7 +5,7 @@ set -euo pipefail
 cd "$(dirname "$0")"
 mode=${1:-start}
 export PATH="$PATH:/usr/sbin"
-if ! command -v mono fastcgi-mono-server4 nginx curl >/dev/null; then
+if ! (command -v mono && command -v fastcgi-mono-server4 && command -v nginx && command -v curl) >/dev/null; then
     apt-get update -q
     DEBIAN_FRONTEND=noninteractive apt-get install -y -q mono-devel mono-fastcgi-server4 nginx-light curl
 fi
