@@ -127,12 +127,16 @@ Public Class Export
         da.SelectCommand = cmd
         Dim dt As New DataTable
         da.Fill(dt)
-        ' With no rows the grid is not rebound and keeps showing what it showed before, which may
-        ' be another job's containers.
+        ' With no rows the grid is emptied, so it never keeps showing another job's containers.
         If dt.Rows.Count > 0 Then
             dgv.DataSource = dt
             dgv.DataBind()
+        Else
+            dgv.DataSource = Nothing
+            dgv.DataBind()
         End If
+        ' The reloaded rows may stand in another order, so no row stays picked for Update Container.
+        dgv.SelectedIndex = -1
         cn.Close()
 
     End Sub
@@ -194,6 +198,8 @@ Public Class Export
             cmd.ExecuteNonQuery()
 
             ScriptManager.RegisterStartupScript(Page, Page.GetType, "err_msg", "alert('Export Entry Modified Successfully.');", True)
+
+            cn.Close()
 
         Else
             ClientScript.RegisterStartupScript(Me.GetType(), "alert", "alert('You clicked NO!');", True)
@@ -265,21 +271,21 @@ Public Class Export
 
         ' The cell indexes follow the column layout of vw_ExportDetls as bound to dgv, with
         ' container fields from cell 26 on. Reordering the view or the grid columns shifts every
-        ' field. A blank cell reads back as "&nbsp;" and other text comes HTML-encoded, and both
-        ' are copied as they stand.
-        txtBookingNo.Text = dgv.SelectedRow.Cells(26).Text
-        txtContainerSealNo.Text = dgv.SelectedRow.Cells(27).Text
-        txtTareWt.Text = dgv.SelectedRow.Cells(28).Text
-        txtPayLoad.Text = dgv.SelectedRow.Cells(29).Text
-        txtVGMWt.Text = dgv.SelectedRow.Cells(30).Text
-        txtLorryNo.Text = dgv.SelectedRow.Cells(31).Text
-        txtPickedOn.Text = dgv.SelectedRow.Cells(32).Text
-        txtReachAtFactory.Text = dgv.SelectedRow.Cells(33).Text
-        txtReleaseFromFactory.Text = dgv.SelectedRow.Cells(34).Text
-        txtEntryAtDock.Text = dgv.SelectedRow.Cells(35).Text
-        txtActualUnloadingOn.Text = dgv.SelectedRow.Cells(36).Text
-        txtTransportName.Text = dgv.SelectedRow.Cells(37).Text
-        txtRemarkOfContainer.Text = dgv.SelectedRow.Cells(38).Text
+        ' field. A blank cell reads back as "&nbsp;" and other text comes HTML-encoded, so each
+        ' cell is decoded, with "&nbsp;" read as empty.
+        txtBookingNo.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(26).Text.Replace("&nbsp;", ""))
+        txtContainerSealNo.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(27).Text.Replace("&nbsp;", ""))
+        txtTareWt.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(28).Text.Replace("&nbsp;", ""))
+        txtPayLoad.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(29).Text.Replace("&nbsp;", ""))
+        txtVGMWt.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(30).Text.Replace("&nbsp;", ""))
+        txtLorryNo.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(31).Text.Replace("&nbsp;", ""))
+        txtPickedOn.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(32).Text.Replace("&nbsp;", ""))
+        txtReachAtFactory.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(33).Text.Replace("&nbsp;", ""))
+        txtReleaseFromFactory.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(34).Text.Replace("&nbsp;", ""))
+        txtEntryAtDock.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(35).Text.Replace("&nbsp;", ""))
+        txtActualUnloadingOn.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(36).Text.Replace("&nbsp;", ""))
+        txtTransportName.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(37).Text.Replace("&nbsp;", ""))
+        txtRemarkOfContainer.Text = Server.HtmlDecode(dgv.SelectedRow.Cells(38).Text.Replace("&nbsp;", ""))
     End Sub
 
     Protected Sub cmdUpdateContainer_Click(sender As Object, e As EventArgs) Handles cmdUpdateContainer.Click
@@ -293,10 +299,12 @@ Public Class Export
         cn = New SqlClient.SqlConnection(str)
         cn.Open()
         cmd = New SqlClient.SqlCommand
-        ' Every container row of this job is deleted, not only the one picked in the grid. After
-        ' the insert below, the job holds just the container now in the form.
-        cmd.CommandText = "Delete from ExportContainer where JobNo =@JobNo"
+        ' Only the container picked in the grid is deleted, found by its Booking No and Container
+        ' Seal No as the grid shows them; the insert below puts it back as it now is in the form.
+        cmd.CommandText = "Delete from ExportContainer where JobNo =@JobNo and BookingNo =@OldBookingNo and ContainerSealNo =@OldContainerSealNo"
         cmd.Parameters.AddWithValue("@JobNo", txtJobNo.Text)
+        cmd.Parameters.AddWithValue("@OldBookingNo", Server.HtmlDecode(dgv.SelectedRow.Cells(26).Text.Replace("&nbsp;", "")))
+        cmd.Parameters.AddWithValue("@OldContainerSealNo", Server.HtmlDecode(dgv.SelectedRow.Cells(27).Text.Replace("&nbsp;", "")))
         cmd.Connection = cn
         cmd.ExecuteNonQuery()
 

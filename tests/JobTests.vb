@@ -7,7 +7,7 @@ Public Class JobTests
     End Function
 
     Shared Sub AddContainer(export As Browser, bookingNo As String)
-        export.Submit("txtBookingNo", bookingNo, "txtRemarkOfContainer", "Remark " & bookingNo,
+        export.Submit("txtBookingNo", bookingNo, "txtRemarkOfContainer", "T & S " & bookingNo,
                       "cmdAddContainer", "Add Container")
     End Sub
 
@@ -71,6 +71,8 @@ Public Class JobTests
         Assert.Equal(2, shown.GridRows())
         Assert.Contains(">BK-1<", shown.Html)
         Assert.Contains(">BK-2<", shown.Html)
+        shown.Submit("txtJobNo", "ADD-0", "cmdDisplay", "Display")
+        Assert.Equal(0, shown.GridRows())
     End Sub
 
     <Fact>
@@ -80,7 +82,8 @@ Public Class JobTests
         AddContainer(export, "BK-2")
         export.Submit("__EVENTTARGET", "dgv", "__EVENTARGUMENT", "Select$0")
         Assert.Equal("BK-1", export.Field("txtBookingNo"))
-        Assert.Equal("Remark BK-1", export.Field("txtRemarkOfContainer"))
+        Assert.Equal("T & S BK-1", export.Field("txtRemarkOfContainer"))
+        Assert.Equal("", export.Field("txtContainerSealNo"))
     End Sub
 
     <Fact>
@@ -111,13 +114,19 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub UpdateContainer_LeavesOnlyTheFormsContainer()
+    Sub UpdateContainer_ReplacesTheSelectedContainer()
         Dim export = SavedJob("UPC-1")
         AddContainer(export, "BK-1")
         AddContainer(export, "BK-2")
+        export.Submit("__EVENTTARGET", "dgv", "__EVENTARGUMENT", "Select$0")
         export.Submit("txtBookingNo", "BK-3", "cmdUpdateContainer", "Update Container")
+        ' Clicked again with no row picked anew, it replaces no other container.
+        export.Submit("cmdUpdateContainer", "Update Container")
         Dim shown = Displayed("UPC-1")
-        Assert.Equal(1, shown.GridRows())
+        Assert.Equal(2, shown.GridRows())
+        Assert.DoesNotContain(">BK-1<", shown.Html)
+        Assert.Contains(">BK-2<", shown.Html)
+        Assert.Contains(">T &amp; S BK-1<", shown.Html)
         Assert.Contains(">BK-3<", shown.Html)
     End Sub
 End Class
