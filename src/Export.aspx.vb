@@ -325,7 +325,6 @@ Public Class Export
         cmd.Parameters.AddWithValue("@TransportName", txtTransportName.Text)
         cmd.Parameters.AddWithValue("@RemarkOfContainer", txtRemarkOfContainer.Text)
         cmd.Connection = cn
-        cmd.Connection = cn
         cmd.ExecuteNonQuery()
 
         ScriptManager.RegisterStartupScript(Page, Page.GetType, "err_msg", "alert('Container Added Successfully.');", True)
